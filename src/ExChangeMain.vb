@@ -456,6 +456,7 @@ Public Class ExChangeMain
                 Ret_ID_NewLayer = createLayer(TrActLocal, AcadDoc.Database, Ent.Layer & "_Err")
             End If
             Ent.LayerId = Ret_ID_NewLayer
+            res = True
         Catch ex As Exception
             TORTERIOMessaging.MessageAdd2("Element konnte nicht auf ImportErrLayer gelegt werden")
         Finally
@@ -499,6 +500,7 @@ Public Class ExChangeMain
             ' can be set.
             If Not Ent.IsWriteEnabled Then Ent.UpgradeOpen()
             Ent.LayerId = Ret_ID_NewLayer
+            res = True
         Catch ex As Exception
             TORTERIOMessaging.MessageAdd2("Element konnte nicht auf ImportLayer gelegt werden")
         End Try
