@@ -92,6 +92,7 @@ Namespace Global.TORTERIOMapConn
                 If Filter.Length > 0 Then ShpTable.Columns.Add("ShpFilter", GetType(Boolean), Filter)
                 Dim LayerId As ObjectId = createLayer(TrAct, AcadDoc.Database, LayerName)
                 While Reader.Read()
+                    Dim Ring As Boolean = Reader.Geometry.Dimension = Dimension.Surface
                     Dim Parts As New List(Of Tuple(Of Coordinate(), Boolean))
                     For i As Integer = 0 To Reader.Geometry.NumGeometries - 1
                         Dim Part As Geometry = Reader.Geometry.GetGeometryN(i)
@@ -122,7 +123,6 @@ Namespace Global.TORTERIOMapConn
                             ShpTable.Rows.Remove(Row)
                             Continue For
                         End If
-                        Dim Ring As Boolean = Reader.Geometry.Dimension = Dimension.Surface
                         Dim Vertices As IEnumerable(Of Point3d) = Part.Item1.Select(Function(c) New Point3d(c.X, c.Y, 0))
                         If Ring AndAlso CloseRings Then Vertices = Vertices.Take(Part.Item1.Length - 1)
                         Dim Ent As Entity = CType(Activator.CreateInstance(EntityType, Vertices, Ring AndAlso CloseRings), Entity)
