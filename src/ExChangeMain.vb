@@ -124,7 +124,10 @@ Public Class ExChangeMain
             ' drawing and in RetDS.
             TORTERIOMessaging.MessageAdd2("Fehler bei Shape-Import", ex)
         Finally
-            If Not Dia_Exchange_Shape Is Nothing Then Dia_Exchange_Shape = Nothing
+            If Not Dia_Exchange_Shape Is Nothing Then
+                Dia_Exchange_Shape.Dispose()
+                Dia_Exchange_Shape = Nothing
+            End If
         End Try
         Return imp_ID_arr
     End Function
@@ -239,7 +242,10 @@ Public Class ExChangeMain
         Catch ex As Exception
             TORTERIO.TORTERIOTools.TORTERIOMessaging.MessageAdd2("Fehler bei Shape-Import", ex)
         Finally
-            If Not Dia_Exchange_Shape Is Nothing Then Dia_Exchange_Shape = Nothing
+            If Not Dia_Exchange_Shape Is Nothing Then
+                Dia_Exchange_Shape.Dispose()
+                Dia_Exchange_Shape = Nothing
+            End If
         End Try
         Return res
     End Function
@@ -345,12 +351,12 @@ Public Class ExChangeMain
 
                                         End Try
                                     End If
-                                    ' The search over this object's draw functions ends only when
-                                    ' both IDs are positive.
-                                    If CInt(row.Item("OOCObjectID")) > 0 AndAlso CInt(row.Item("OOCDrawFuncID")) > 0 Then
-                                        Exit For
-                                    End If
                                 Next
+                                ' The search over the objects ends at the first one whose draw
+                                ' function matched with both IDs positive.
+                                If CInt(row.Item("OOCObjectID")) > 0 AndAlso CInt(row.Item("OOCDrawFuncID")) > 0 Then
+                                    Exit For
+                                End If
                             End If
                         Next
                         'nicht zugeordnete Shape-Elemente werden auf den Fehler-Layer gelegt
@@ -455,6 +461,7 @@ Public Class ExChangeMain
             Else
                 Ret_ID_NewLayer = createLayer(TrActLocal, AcadDoc.Database, Ent.Layer & "_Err")
             End If
+            If Not Ent.IsWriteEnabled Then Ent.UpgradeOpen()
             Ent.LayerId = Ret_ID_NewLayer
             res = True
         Catch ex As Exception
@@ -867,7 +874,7 @@ Public Class ExChangeMain
                                                             If RetManualInputValues Is Nothing Then
                                                                 RetManualInputValues = New TORTERIOTypeDescriptor.TORTERIOTypeDesc
                                                             End If
-                                                            RetManualInputValues.AddProperty(f.FieldName, f.FieldName, System.Type.GetType(f.FieldType), f.FieldName, Nothing, "Globale Werte")
+                                                            RetManualInputValues.AddProperty(f.FieldName, f.FieldName, System.Type.GetType(f.FieldType, False, True), f.FieldName, Nothing, "Globale Werte")
                                                         End If
                                                     Else
                                                         TORTERIOMessaging.MessageAdd2("Definitionsfehler(2) für ShapeExport bei: '" & oobj.Name & "' DispRep: '" & dFunc.OOCDispRep.Name & "', ShpOut_AttributesEval: '" & dFunc.OOCDrawFuncPropsA.ShpOut_AttributesEval)
@@ -933,7 +940,7 @@ Public Class ExChangeMain
                                                             If RetManualInputValues Is Nothing Then
                                                                 RetManualInputValues = New TORTERIOTypeDescriptor.TORTERIOTypeDesc
                                                             End If
-                                                            RetManualInputValues.AddProperty(f.FieldName, f.FieldName, System.Type.GetType(f.FieldType), f.FieldName, Nothing, "Globale Werte")
+                                                            RetManualInputValues.AddProperty(f.FieldName, f.FieldName, System.Type.GetType(f.FieldType, False, True), f.FieldName, Nothing, "Globale Werte")
                                                         End If
                                                     Else
                                                         TORTERIOMessaging.MessageAdd2("Definitionsfehler(3) für ShapeExport bei: '" & oobj.Name & "' DispRep: '" & dFunc.OOCDispRep.Name & "', ShpOut_AttributesEval: '" & dFunc.OOCDrawFuncPropsA.ShpOut_AttributesEval)

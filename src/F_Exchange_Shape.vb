@@ -29,13 +29,14 @@ Public Class F_Exchange_Shape
         Me.TXT_ODTableNamePrefix.Text = My.Settings.ODTableNamePrefix
         ' If the stored directory is not blank, this fires TextChanged, which fills the list.
         ' ImportViaFdo is still True here, so loaded FDO shapes are listed rather than the
-        ' directory's files.
+        ' directory's files; without an FDO connection the source type below lists them again.
         Me.TXT_DirName.Text = My.Settings.ImportDir
         Me.CHK_DissolveBeforeExport.Checked = My.Settings.DissolveBeforeExport
         Me.CHK_DissolveIslandsBeforeExport.Checked = My.Settings.DissolveIslandsBeforeExport
         ' Index 1 is the FDO entry. pImportViaFdo already starts True, so the change handler sees
-        ' no change and does not reload the list.
-        Me.COMB_ImportSourceType.SelectedIndex = 1
+        ' no change and does not reload the list. Without an FDO connection, index 0 lists the
+        ' directory's files.
+        Me.COMB_ImportSourceType.SelectedIndex = If(TORTERIOFdoConn.FdoIsActive, 1, 0)
         Me.TXT_ExportScaleFilter.Text = My.Settings.ExportScaleFilter.ToString
 
         If Not TORTERIOFdoConn.FdoIsActive Then Me.COMB_ImportSourceType.Enabled = False
@@ -180,9 +181,8 @@ Public Class F_Exchange_Shape
     Public ReadOnly Property ExportScaleFilter() As Integer
         Get
             ' Val reads only the leading digits: "25000" gives 25000, "12ab" gives 12, and empty
-            ' text gives 0. Values above 2147483647 make CInt throw OverflowException, which also
-            ' reaches CMD_OK_Click.
-            Return CInt(Val(Me.TXT_ExportScaleFilter.Text))
+            ' text gives 0. Values beyond the Integer range give its nearest limit.
+            Return CInt(Math.Min(Math.Max(Val(Me.TXT_ExportScaleFilter.Text), Integer.MinValue), Integer.MaxValue))
         End Get
     End Property
 
@@ -302,6 +302,7 @@ Public Class F_Exchange_Shape
             If Result = Windows.Forms.DialogResult.OK Then
                 Me.TXT_DirName.Text = FolderDialog.SelectedPath
             End If
+            FolderDialog.Dispose()
 
         Catch ex As Exception
             ' Any failure only shows this message, and TXT_DirName keeps its previous text.

@@ -50,8 +50,8 @@ Public Class F_Exchange_ShapeTORTERIO
             ' filtered list changes, the saved index can pick a different config.
             My.Settings.ImportSHPISH_ExportDispRep_CombSelIndex = Me.COMB_ImportConfig.SelectedIndex
             ' Val reads the leading number and CInt rounds it: "500m" gives 500, "abc" gives 0,
-            ' "2.5" gives 2. A value outside the Integer range throws here.
-            My.Settings.ExportScaleFilter = CInt(Val(Me.TXT_ExportScaleFilter.Text))
+            ' "2.5" gives 2. A value outside the Integer range gives its nearest limit.
+            My.Settings.ExportScaleFilter = CInt(Math.Min(Math.Max(Val(Me.TXT_ExportScaleFilter.Text), Integer.MinValue), Integer.MaxValue))
             My.Settings.Save()
         End If
     End Sub
@@ -122,7 +122,7 @@ Public Class F_Exchange_ShapeTORTERIO
     End Property
     ReadOnly Property ExportScaleFilter As Integer
         Get
-            Return CInt(Val(Me.TXT_ExportScaleFilter.Text))
+            Return CInt(Math.Min(Math.Max(Val(Me.TXT_ExportScaleFilter.Text), Integer.MinValue), Integer.MaxValue))
         End Get
     End Property
 
@@ -228,6 +228,7 @@ Public Class F_Exchange_ShapeTORTERIO
             If dr = Windows.Forms.DialogResult.OK Then
                 myCallingSender.Text = dirDial.SelectedPath
             End If
+            dirDial.Dispose()
         Catch ex As Exception
             MsgBox("Fehler bei Verzeichnisauswahl")
         End Try

@@ -66,7 +66,18 @@ Namespace Autodesk.AutoCAD.DatabaseServices
 
     Public Class Entity
         Inherits DBObject
+        Private pLayerId As ObjectId
+
+        ''' <summary>As in the host, an entity of the drawing must be open for write to change.</summary>
         Public Property LayerId As ObjectId
+            Get
+                Return pLayerId
+            End Get
+            Set(ByVal Value As ObjectId)
+                If pHandle.Value <> 0 AndAlso Not pWriteEnabled Then Throw New InvalidOperationException("eNotOpenForWrite")
+                pLayerId = Value
+            End Set
+        End Property
 
         Public ReadOnly Property Layer As String
             Get

@@ -155,6 +155,20 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub F_Exchange_Shape_ListsTheImportDirectoryWithoutAnFdoConnection()
+        WriteShape("parcels")
+        Autodesk.Gis.Map.HostMapApplication.FdoShapeConnections.Clear()
+        TORTERIO.OOC.My.MySettings.Default.ImportDir = Dir
+        Dim Dialog As New F_Exchange_Shape
+        Dialog.Show()
+
+        Assert.False(Dialog.ImportViaFdo)
+        Assert.EndsWith("PARCELS", CStr(Assert.Single(Dialog.LST_FilesToHandle.CheckedItems)))
+        Assert.True(Dialog.TXT_DirName.Enabled)
+        Dialog.Close()
+    End Sub
+
+    <Fact>
     Public Sub checkSettings_NeedsAnExistingFolderACheckedShapeAndAConfiguration()
         WriteShape("parcels")
         Dim Dialog As New F_Exchange_ShapeTORTERIO
