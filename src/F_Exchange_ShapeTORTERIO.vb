@@ -51,7 +51,7 @@ Public Class F_Exchange_ShapeTORTERIO
             My.Settings.ImportSHPISH_ExportDispRep_CombSelIndex = Me.COMB_ImportConfig.SelectedIndex
             ' Val reads the leading number and CInt rounds it: "500m" gives 500, "abc" gives 0,
             ' "2.5" gives 2. A value outside the Integer range gives its nearest limit.
-            My.Settings.ExportScaleFilter = CInt(Math.Min(Math.Max(Val(Me.TXT_ExportScaleFilter.Text), Integer.MinValue), Integer.MaxValue))
+            My.Settings.ExportScaleFilter = Me.ExportScaleFilter
             My.Settings.Save()
         End If
     End Sub
