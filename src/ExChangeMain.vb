@@ -59,12 +59,12 @@ Public Class ExChangeMain
                             If Dia_Exchange_Shape.ImportViaFdo Then
                                 ' In this branch results go only into RetDS; imp_ID_arr is never
                                 ' filled, so the returned array is empty.
-                                Dim ent_ityCnt As Integer = 0
+                                Dim entityCnt As Integer = 0
                                 For Each entry As String In retColl
                                     ' The name is the last path segment, upper-cased, with ".SHP"
                                     ' removed; "C:\Data\Roads.shp" gives "ROADS".
-                                    Dim ShpNRT As String = TORTERIOString.TORTERIO_StringPart(entry.ToUpper, -1, "\").Replace(".SHP", "")
-                                    AcSendMessage(vbCr & "Import " & ShpNRT, False, False, True)
+                                    Dim ShpName As String = TORTERIOString.TORTERIO_StringPart(entry.ToUpper, -1, "\").Replace(".SHP", "")
+                                    AcSendMessage(vbCr & "Import " & ShpName, False, False, True)
                                     Dim RetDetTable As DataTable = TORTERIOFdoConn.getShapeGeoms(entry, _
                                                                                             My.Settings.LayerNamePrefix, _
                                                                                             True, True, "", True, GetType(Polyline2d), New Extents3d())
@@ -74,29 +74,29 @@ Public Class ExChangeMain
                                         ' remaining files.
                                         RetDS.Tables.Add(RetDetTable)
                                         AcSendMessage(" (" & RetDetTable.Rows.Count.ToString & " Elemente)", True, False, True)
-                                        ent_ityCnt += RetDetTable.Rows.Count
+                                        entityCnt += RetDetTable.Rows.Count
                                     End If
                                 Next
                             Else
-                                Dim ent_ityCnt As Integer = 0
+                                Dim entityCnt As Integer = 0
                                 Dim TableNameList As String = ""
                                 For Each entry As String In retColl
-                                    Dim ShpNRT As String = TORTERIOString.TORTERIO_StringPart(entry.ToUpper, -1, "\").Replace(".SHP", "")
-                                    AcSendMessage(vbCr & "Import " & ShpNRT, False, False, True)
+                                    Dim ShpName As String = TORTERIOString.TORTERIO_StringPart(entry.ToUpper, -1, "\").Replace(".SHP", "")
+                                    AcSendMessage(vbCr & "Import " & ShpName, False, False, True)
                                     ' Each shapefile gets its own layer and object data table,
                                     ' named from the configured prefix plus the shape name.
-                                    Dim ent_ity As Integer = importShape(entry, My.Settings.LayerNamePrefix & ShpNRT, _
-                                                                         My.Settings.ODTableNamePrefix & ShpNRT)
-                                    AcSendMessage(" (" & ent_ity.ToString & " Elemente)", True, False, True)
-                                    If ent_ity > 0 Then
+                                    Dim shpEntityCnt As Integer = importShape(entry, My.Settings.LayerNamePrefix & ShpName, _
+                                                                              My.Settings.ODTableNamePrefix & ShpName)
+                                    AcSendMessage(" (" & shpEntityCnt.ToString & " Elemente)", True, False, True)
+                                    If shpEntityCnt > 0 Then
                                         ' Each layer name is appended with a leading comma that
                                         ' Mid removes below, so ",<prefix>ROADS,<prefix>RIVERS"
                                         ' becomes "<prefix>ROADS,<prefix>RIVERS".
-                                        TableNameList &= "," & My.Settings.LayerNamePrefix & ShpNRT
-                                        ent_ityCnt += ent_ity
+                                        TableNameList &= "," & My.Settings.LayerNamePrefix & ShpName
+                                        entityCnt += shpEntityCnt
                                     End If
                                 Next
-                                If ent_ityCnt > 0 AndAlso TableNameList.Length > 2 Then
+                                If entityCnt > 0 AndAlso TableNameList.Length > 2 Then
                                     AcSendMessage(vbCr & "Import-Geometrie abgeschlossen, Konvertierung in OOC-Elemente", True, False, True)
                                     TableNameList = Mid(TableNameList, 2)
                                     ' This selects every object on the imported layers; only this
@@ -287,7 +287,7 @@ Public Class ExChangeMain
                 For Each tab As DataTable In DS.Tables
                     'messenden Output ausgeben
                     AcSendMessage("Analyse Shape-Werte ==> OoC ('" & tab.TableName & "')", True, False, True)
-                    Dim ent_ityCnt As Integer = 0
+                    Dim entityCnt As Integer = 0
                     'Markierungen vorbelegen
                     For Each row As DataRow In tab.Rows
                         ' Markers are reset to -1 on every run, so re-evaluating the same DataSet
@@ -310,17 +310,17 @@ Public Class ExChangeMain
                                             Dim DrawFuncPropsA As OOCConfig.OOCConfigData.OOCObjectDrawFuncPropA = dFunc.OOCDrawFuncPropsA
                                             If Not DrawFuncPropsA.ShpIn_ObjectIdEval Is Nothing AndAlso DrawFuncPropsA.ShpIn_ObjectIdEval.Length > 0 Then
                                                 'check Shape-Namen stimmt überein
-                                                'check Eval des Extress-Statements 
+                                                'check Eval des Express-Statements 
                                                 If isShapeFileNameOK(row("ShapeName").ToString, DrawFuncPropsA.ShpExchange_ShapeFileName) Then
-                                                    Dim ExtressStrEvaluated As String = FormulaReplaceVariables(row, DrawFuncPropsA.ShpIn_ObjectIdEval)
+                                                    Dim ExpressStrEvaluated As String = FormulaReplaceVariables(row, DrawFuncPropsA.ShpIn_ObjectIdEval)
                                                     'Evaluierung gestartet
                                                     Dim bool As Object = Nothing
                                                     ' After substitution, the exact upper-case text ALL
                                                     ' matches every row without calling the evaluator.
-                                                    If ExtressStrEvaluated = "ALL" Then
+                                                    If ExpressStrEvaluated = "ALL" Then
                                                         bool = True
                                                     Else
-                                                        bool = FormulaEval("(" & ExtressStrEvaluated & ")", ShpImportEvalMode)
+                                                        bool = FormulaEval("(" & ExpressStrEvaluated & ")", ShpImportEvalMode)
                                                     End If
                                                     Dim boolVal As Boolean = False
                                                     ' Results that do not parse as Boolean, including
@@ -343,7 +343,7 @@ Public Class ExChangeMain
                                                             Exit For
                                                         End If
                                                     Else
-                                                        TORTERIOMessaging.MessageAdd2("Fehler in Formelauswertung: '" & ExtressStrEvaluated & "'")
+                                                        TORTERIOMessaging.MessageAdd2("Fehler in Formelauswertung: '" & ExpressStrEvaluated & "'")
                                                     End If
                                                 End If
                                             End If
@@ -361,14 +361,14 @@ Public Class ExChangeMain
                         Next
                         'nicht zugeordnete Shape-Elemente werden auf den Fehler-Layer gelegt
                         If CInt(row.Item("OOCObjectID")) = -1 OrElse CInt(row.Item("OOCDrawFuncID")) = -1 Then
-                            Dim trRentStr As ObjectId = getObjectIDByHandle(AcadDoc.Database, CStr(row.Item("EntHandle")))
+                            Dim errEntId As ObjectId = getObjectIDByHandle(AcadDoc.Database, CStr(row.Item("EntHandle")))
                             ' An exception while looking up or opening the entity reaches the
                             ' outer Catch. The transaction is then disposed without Commit and no
                             ' entity of any table is moved, but the row markers already set in the
                             ' DataSet remain.
-                            Dim trRentEnt As Entity = TrAct.GetObject(trRentStr, OpenMode.ForRead)
-                            If Not trRentEnt Is Nothing Then
-                                ExChangeMain.setEntToErrLayer(TrAct, AcadDoc, trRentEnt, ErrLayerSuffix)
+                            Dim errEnt As Entity = TrAct.GetObject(errEntId, OpenMode.ForRead)
+                            If Not errEnt Is Nothing Then
+                                ExChangeMain.setEntToErrLayer(TrAct, AcadDoc, errEnt, ErrLayerSuffix)
                             End If
 
                         End If
@@ -853,7 +853,7 @@ Public Class ExChangeMain
         ' Collects only the <<OOCManualInput>> fields of draw functions that belong to DispRep and
         ' name a shapefile; no tables are built. A field that cannot be parsed sets the result to
         ' False, but scanning continues.
-        Dim ErgStr As Boolean = True
+        Dim res As Boolean = True
         If Not OOCObjects Is Nothing AndAlso OOCObjects.Count > 0 AndAlso Not DispRep Is Nothing Then
             For Each oobj As OOCConfig.OOCConfigData.OOCObject In OOCObjects
                 If Not oobj.OOCDrawFuncColl Is Nothing AndAlso oobj.OOCDrawFuncColl.Count > 0 Then
@@ -878,14 +878,14 @@ Public Class ExChangeMain
                                                         End If
                                                     Else
                                                         TORTERIOMessaging.MessageAdd2("Definitionsfehler(2) für ShapeExport bei: '" & oobj.Name & "' DispRep: '" & dFunc.OOCDispRep.Name & "', ShpOut_AttributesEval: '" & dFunc.OOCDrawFuncPropsA.ShpOut_AttributesEval)
-                                                        ErgStr = False
+                                                        res = False
                                                     End If
                                                 Next
                                             End If
                                         End If
                                     Catch ex As Exception
                                         TORTERIOMessaging.MessageAdd2("Definitionsfehler(1) für ShapeExport bei: '" & oobj.Name & "' DispRep: '" & dFunc.OOCDispRep.Name & "', ShpOut_AttributesEval: '" & dFunc.OOCDrawFuncPropsA.ShpOut_AttributesEval)
-                                        ErgStr = False
+                                        res = False
                                     End Try
                                 End If
                             End If
@@ -894,7 +894,7 @@ Public Class ExChangeMain
                 End If
             Next
         End If
-        Return ErgStr
+        Return res
     End Function
 
     ''' <summary>
@@ -920,7 +920,7 @@ Public Class ExChangeMain
                                                 ) As Boolean
         ' Builds one definition table per configured shapefile in StructureDS, and several draw
         ' functions naming the same shapefile share one table.
-        Dim ErgStr As Boolean = True
+        Dim res As Boolean = True
         If Not OOCObjects Is Nothing AndAlso OOCObjects.Count > 0 AndAlso Not DispRep Is Nothing Then
             For Each oobj As OOCConfig.OOCConfigData.OOCObject In OOCObjects
                 If Not oobj.OOCDrawFuncColl Is Nothing AndAlso oobj.OOCDrawFuncColl.Count > 0 Then
@@ -944,7 +944,7 @@ Public Class ExChangeMain
                                                         End If
                                                     Else
                                                         TORTERIOMessaging.MessageAdd2("Definitionsfehler(3) für ShapeExport bei: '" & oobj.Name & "' DispRep: '" & dFunc.OOCDispRep.Name & "', ShpOut_AttributesEval: '" & dFunc.OOCDrawFuncPropsA.ShpOut_AttributesEval)
-                                                        ErgStr = False
+                                                        res = False
                                                         ' With EscapeOnErr, an error leaves only the field
                                                         ' loop. The remaining draw functions of this object
                                                         ' are still processed, and the object loop stops at
@@ -953,14 +953,14 @@ Public Class ExChangeMain
                                                     End If
                                                 Else
                                                     TORTERIOMessaging.MessageAdd2("Definitionsfehler(2) für ShapeExport bei: '" & oobj.Name & "' DispRep: '" & dFunc.OOCDispRep.Name & "', ShpOut_AttributesEval: '" & dFunc.OOCDrawFuncPropsA.ShpOut_AttributesEval)
-                                                    ErgStr = False
+                                                    res = False
                                                     If EscapeOnErr Then Exit For
                                                 End If
                                             Next
                                         End If
                                     Catch ex As Exception
                                         TORTERIOMessaging.MessageAdd2("Definitionsfehler(1) für ShapeExport bei: '" & oobj.Name & "' DispRep: '" & dFunc.OOCDispRep.Name & "', ShpOut_AttributesEval: '" & dFunc.OOCDrawFuncPropsA.ShpOut_AttributesEval)
-                                        ErgStr = False
+                                        res = False
                                         ' An exception leaves the draw-function loop of this
                                         ' object.
                                         If EscapeOnErr Then Exit For
@@ -969,7 +969,7 @@ Public Class ExChangeMain
                             End If
                         End If
                     Next
-                    If Not ErgStr AndAlso EscapeOnErr Then Exit For
+                    If Not res AndAlso EscapeOnErr Then Exit For
                 End If
             Next
         End If
@@ -977,8 +977,8 @@ Public Class ExChangeMain
         ' count.
         If StructureDS.Tables Is Nothing OrElse StructureDS.Tables.Count < 1 Then
             TORTERIOMessaging.MessageAdd2("keine Definitionen für Export in Konfig (es ist zwar eine DispRep für Export vorhanden, aber es gibt zu keinem OOC-Objekt die Einstellung, wie es wohin zu exportieren ist)")
-            ErgStr = False
+            res = False
         End If
-        Return ErgStr
+        Return res
     End Function
 End Class 'ExChangeMain
