@@ -35,7 +35,6 @@ Public Class ExChangeMain
                                                ByRef RetDS As DataSet _
                                                ) As ObjectId()
         Dim imp_ID_arr As ObjectId() = New ObjectId() {}
-        Dim TransAct As Transaction = Nothing
         ' A Nothing RetDS is replaced, so the caller always gets a DataSet back through the ByRef
         ' parameter.
         If RetDS Is Nothing Then RetDS = New DataSet
@@ -59,7 +58,6 @@ Public Class ExChangeMain
                             If Dia_Exchange_Shape.ImportViaFdo Then
                                 ' In this branch results go only into RetDS; imp_ID_arr is never
                                 ' filled, so the returned array is empty.
-                                Dim entityCnt As Integer = 0
                                 For Each entry As String In retColl
                                     ' The name is the last path segment, upper-cased, with ".SHP"
                                     ' removed; "C:\Data\Roads.shp" gives "ROADS".
@@ -74,7 +72,6 @@ Public Class ExChangeMain
                                         ' remaining files.
                                         RetDS.Tables.Add(RetDetTable)
                                         AcSendMessage(" (" & RetDetTable.Rows.Count.ToString & " Elemente)", True, False, True)
-                                        entityCnt += RetDetTable.Rows.Count
                                     End If
                                 Next
                             Else
@@ -287,7 +284,6 @@ Public Class ExChangeMain
                 For Each tab As DataTable In DS.Tables
                     'messenden Output ausgeben
                     AcSendMessage("Analyse Shape-Werte ==> OoC ('" & tab.TableName & "')", True, False, True)
-                    Dim entityCnt As Integer = 0
                     'Markierungen vorbelegen
                     For Each row As DataRow In tab.Rows
                         ' Markers are reset to -1 on every run, so re-evaluating the same DataSet
