@@ -288,7 +288,7 @@ Public Class F_Exchange_Shape
     End Sub
 
 
-    Private Sub TXT_DirName_Select_Click(ByVal sender As System.Object, _
+    Private Sub CMD_DirName_Select_Click(ByVal sender As System.Object, _
                                          ByVal e As System.EventArgs) _
                                          Handles CMD_DirName_Select.Click
         Dim FolderDialog As FolderBrowserDialog

@@ -1,28 +1,28 @@
 Public Class F_Exchange_ShapeTORTERIO
     Private Sub F_Exchange_ShapeTORTERIO_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim mys As String
+        Dim myFolder As String
         ' The panel is visible in export mode, where the source box holds the template folder. In
         ' import mode it holds the plain source folder, under a different settings key.
         If PAN_DestFolder.Visible = True Then
-            mys = My.Settings.ImportSHPISH_TemplateFolder
-            If (Not String.IsNullOrEmpty(mys)) AndAlso (My.Computer.FileSystem.DirectoryExists(mys) = True) Then
+            myFolder = My.Settings.ImportSHPISH_TemplateFolder
+            If (Not String.IsNullOrEmpty(myFolder)) AndAlso (My.Computer.FileSystem.DirectoryExists(myFolder) = True) Then
                 ' Setting the text raises TextChanged, which lists the .shp files and checks them
                 ' all.
-                Me.TXT_ImportSourceFolder.Text = mys
+                Me.TXT_ImportSourceFolder.Text = myFolder
             Else
                 Me.TXT_ImportSourceFolder.Text = ""
             End If
         Else
-            mys = My.Settings.ImportSHPISH_SourceFolder
-            If (Not String.IsNullOrEmpty(mys)) AndAlso (My.Computer.FileSystem.DirectoryExists(mys) = True) Then
-                Me.TXT_ImportSourceFolder.Text = mys
+            myFolder = My.Settings.ImportSHPISH_SourceFolder
+            If (Not String.IsNullOrEmpty(myFolder)) AndAlso (My.Computer.FileSystem.DirectoryExists(myFolder) = True) Then
+                Me.TXT_ImportSourceFolder.Text = myFolder
             Else
                 Me.TXT_ImportSourceFolder.Text = ""
             End If
         End If
-        mys = My.Settings.ImportSHPISH_DestFolder
-        If (Not String.IsNullOrEmpty(mys)) AndAlso (My.Computer.FileSystem.DirectoryExists(mys) = True) Then
-            Me.TXT_ExportDestFolder.Text = mys
+        myFolder = My.Settings.ImportSHPISH_DestFolder
+        If (Not String.IsNullOrEmpty(myFolder)) AndAlso (My.Computer.FileSystem.DirectoryExists(myFolder) = True) Then
+            Me.TXT_ExportDestFolder.Text = myFolder
         Else
             Me.TXT_ExportDestFolder.Text = ""
         End If
@@ -187,7 +187,7 @@ Public Class F_Exchange_ShapeTORTERIO
         '*             TRUE --> vorhanden
         '**********************************************************************
         setOOCConfig = False
-        Dim myLastImportExportDispRepName As Integer = My.Settings.ImportSHPISH_ExportDispRep_CombSelIndex
+        Dim myLastImportExportDispRepIdx As Integer = My.Settings.ImportSHPISH_ExportDispRep_CombSelIndex
         ' Every element must be an OOCDispRep; any other type throws on the cast. Only configs
         ' marked IsForExchange are offered.
         For Each myOOCDispRep As TORTERIO.OOC.OOCConfig.OOCConfigData.OOCDispRep In OOCDispReps
@@ -199,8 +199,8 @@ Public Class F_Exchange_ShapeTORTERIO
         If Me.COMB_ImportConfig.Items.Count > 0 Then
             setOOCConfig = True
             ' A saved index outside the current list falls back to the first config.
-            If myLastImportExportDispRepName >= 0 AndAlso myLastImportExportDispRepName <= Me.COMB_ImportConfig.Items.Count - 1 Then
-                Me.COMB_ImportConfig.SelectedIndex = myLastImportExportDispRepName
+            If myLastImportExportDispRepIdx >= 0 AndAlso myLastImportExportDispRepIdx <= Me.COMB_ImportConfig.Items.Count - 1 Then
+                Me.COMB_ImportConfig.SelectedIndex = myLastImportExportDispRepIdx
             Else
                 Me.COMB_ImportConfig.SelectedIndex = 0
             End If
@@ -209,24 +209,24 @@ Public Class F_Exchange_ShapeTORTERIO
     End Function
     Private Sub CMD_ExportDestFolder_Select_Click(sender As Object, e As EventArgs) Handles CMD_ExportDestFolder_Select.Click, CMD_ImportSourceFolder_Select.Click
         Try
-            Dim myCallingSender As System.Windows.Forms.TextBox = Nothing
+            Dim myFolderTextBox As System.Windows.Forms.TextBox = Nothing
 
 
             ' One handler serves both browse buttons; the sender's Name picks the text box to
             ' fill. A new source folder then refills the file list through TextChanged.
             If CType(sender, System.Windows.Forms.Control).Name = Me.CMD_ImportSourceFolder_Select.Name Then
-                myCallingSender = Me.TXT_ImportSourceFolder
+                myFolderTextBox = Me.TXT_ImportSourceFolder
             Else
-                myCallingSender = Me.TXT_ExportDestFolder
+                myFolderTextBox = Me.TXT_ExportDestFolder
             End If
 
             Dim dirDial As System.Windows.Forms.FolderBrowserDialog = New System.Windows.Forms.FolderBrowserDialog()
-            dirDial.SelectedPath = myCallingSender.Text
+            dirDial.SelectedPath = myFolderTextBox.Text
             dirDial.ShowNewFolderButton = False
 
             Dim dr As Windows.Forms.DialogResult = dirDial.ShowDialog()
             If dr = Windows.Forms.DialogResult.OK Then
-                myCallingSender.Text = dirDial.SelectedPath
+                myFolderTextBox.Text = dirDial.SelectedPath
             End If
             dirDial.Dispose()
         Catch ex As Exception
