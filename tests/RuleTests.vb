@@ -7,7 +7,7 @@ Imports TORTERIO.TORTERIOAcadConn
 Imports TORTERIO.TORTERIOTools
 Imports TORTERIO.TORTERIOTools.TORTERIOTypeDescriptor
 
-''' <summary>The rules, branches and error paths that the jobs rest on.</summary>
+''' <summary>The rules, branches and error paths that the entry points of the shape exchange rest on.</summary>
 Public Class RuleTests
     Inherits ExchangeTest
 

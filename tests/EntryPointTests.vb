@@ -4,8 +4,8 @@ Imports TORTERIO.OOC
 Imports TORTERIO.OOC.OOCConfig
 Imports TORTERIO.TORTERIOTools.TORTERIOTypeDescriptor
 
-''' <summary>One test for each job of the shape exchange, as the program joins it.</summary>
-Public Class JobTests
+''' <summary>One test for each entry point of the shape exchange, called as the OOC application calls it.</summary>
+Public Class EntryPointTests
     Inherits ExchangeTest
 
     <Fact>
